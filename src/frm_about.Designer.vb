@@ -48,7 +48,7 @@ Partial Class frm_about
         'cmd_ok
         '
         Me.cmd_ok.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.cmd_ok.Location = New System.Drawing.Point(96, 56)
+        Me.cmd_ok.Location = New System.Drawing.Point(140, 56)
         Me.cmd_ok.Name = "cmd_ok"
         Me.cmd_ok.Size = New System.Drawing.Size(88, 24)
         Me.cmd_ok.TabIndex = 2
@@ -60,7 +60,7 @@ Partial Class frm_about
         Me.AcceptButton = Me.cmd_ok
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(196, 92)
+        Me.ClientSize = New System.Drawing.Size(240, 92)
         Me.Controls.Add(Me.cmd_ok)
         Me.Controls.Add(Me.lbl_version)
         Me.Controls.Add(Me.lbl_title)
