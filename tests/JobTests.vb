@@ -1,28 +1,12 @@
 Imports DefragDrives
-Imports Settings = DefragDrives.My.MySettings
 
 ''' <summary>One test for each job of the program, driven through Frm_main.</summary>
 Public Class JobTests
-    Implements IDisposable
-
-    Private main As Frm_main
-
-    Sub Dispose() Implements IDisposable.Dispose
-        If main IsNot Nothing AndAlso Not main.IsDisposed Then main.Close()
-        Application.VisualStyleState = VisualStyles.VisualStyleState.ClientAndNonClientAreasEnabled
-    End Sub
-
-    Private Sub Open(ParamArray letters() As String)
-        main = Ui.Open()
-        Dim boxes = {main.txt_1, main.txt_2, main.txt_3}
-        For i = 0 To letters.Length - 1
-            boxes(i).Text = letters(i)
-        Next
-    End Sub
+    Inherits FormTest
 
     <Fact>
     Sub StartShowsFrmMainThroughTheApplicationFramework()
-        Settings.Default.Reset()
+        Ui.FreshSettings()
         Dim seen As Form = Nothing
         Dim focused As Boolean
         Dim closer As New Timer With {.Interval = 200}
@@ -55,7 +39,8 @@ Public Class JobTests
         main.cmd_analyze.PerformClick()
         Assert.False(main.cmd_analyze.Enabled)
         Assert.StartsWith("Analyzing", main.Status_1.Text)
-        Ui.WaitFor(Function() main.rad_adv.Enabled AndAlso Ui.ScreenText().Contains("missing"))
+        Ui.WaitForRun(main)
+        Ui.WaitFor(Function() Ui.ScreenText().Contains("missing"))
         Assert.Equal("Ready", main.Status_1.Text)
         Assert.False(File.Exists("dfg.bat"))
         Dim screen = Ui.ScreenText()
@@ -69,7 +54,7 @@ Public Class JobTests
         Open("c")
         main.cmd_defrag.PerformClick()
         Assert.True(main.Chk_shutdown.Enabled)
-        Ui.WaitFor(Function() main.rad_adv.Enabled)
+        Ui.WaitForRun(main)
         Assert.Equal({"Notification: Defragmentation completed."}, Ui.Dialogs)
         Assert.False(main.Chk_shutdown.Enabled)
         Assert.Contains("Defragmentation of C: complete.", File.ReadAllText("log.txt"))
@@ -118,8 +103,7 @@ Public Class JobTests
         main.Status_1.Text = ""
         main.ItalianToolStripMenuItem.PerformClick()
         Assert.Equal("", main.Status_1.Text)
-        Settings.Default.Reload()
-        Assert.True(Settings.Default.ItaChk AndAlso Not Settings.Default.EngChk)
+        Assert.Equal({"True", "False"}, {Ui.Saved("ItaChk"), Ui.Saved("EngChk")})
     End Sub
 
     <Fact>
@@ -128,8 +112,8 @@ Public Class JobTests
         ' The restart needs the program's own process, which the test runner's is not.
         Assert.Throws(Of NotSupportedException)(Sub() main.WindowsClassicToolStripMenuItem.PerformClick())
         main.Close()
-        Settings.Default.Reload()
-        main = Ui.Open(freshSettings:=False)
+        Assert.Equal("True", Ui.Saved("WinClStyle"))
+        main = Ui.Show()
         Assert.True(main.WindowsClassicToolStripMenuItem.Checked AndAlso Not main.WindowsStandardToolStripMenuItem.Checked)
         Assert.Equal(VisualStyles.VisualStyleState.NoneEnabled, Application.VisualStyleState)
     End Sub
@@ -140,8 +124,7 @@ Public Class JobTests
         main.ViewConsoleToolStripMenuItem.PerformClick()
         Assert.True(main.ViewConsoleToolStripMenuItem.Checked)
         Assert.Equal("Settings Saved", main.Status_1.Text)
-        Settings.Default.Reload()
-        Assert.True(Settings.Default.ConsoleChk)
+        Assert.Equal("True", Ui.Saved("ConsoleChk"))
     End Sub
 
     <Fact>
@@ -178,8 +161,8 @@ Public Class JobTests
         main.ItalianToolStripMenuItem.PerformClick()
         main.ViewConsoleToolStripMenuItem.PerformClick()
         main.Close()
-        Settings.Default.Reload()
-        main = Ui.Open(freshSettings:=False)
+        Assert.Equal({"True", "True"}, {Ui.Saved("ItaChk"), Ui.Saved("ConsoleChk")})
+        main = Ui.Show()
         Assert.Equal({"Pronto", "Vedi Log"}, {main.Status_1.Text, main.cmd_log.Text})
         Assert.True(main.ItalianToolStripMenuItem.Checked AndAlso main.ViewConsoleToolStripMenuItem.Checked)
     End Sub

@@ -1,5 +1,7 @@
 Imports DefragDrives
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Shows Frm_main as the program does and answers its modal dialogs (MsgBox, InputBox, About):
 ''' each is answered with the next queued answer (a DialogResult, or a String typed into the
@@ -13,8 +15,13 @@ Module Ui
     Private answered As New HashSet(Of Form)
     Private WithEvents answerer As New Timer With {.Interval = 50}
 
-    Function Open(Optional freshSettings As Boolean = True) As Frm_main
-        If freshSettings Then Global.DefragDrives.My.MySettings.Default.Reset()
+    Sub New()
+        ' Each run saves its settings in a folder of its own (where Mono keeps them), so no earlier run's leak in.
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName)
+    End Sub
+
+    ''' <summary>Shows a new Frm_main with the saved settings, after removing what a run leaves.</summary>
+    Function Show() As Frm_main
         For Each f In Directory.GetFiles(".", "*.bat").Concat({"log.txt", Screen})
             File.Delete(f)
         Next
@@ -37,6 +44,28 @@ Module Ui
         Loop
     End Sub
 
+    ''' <summary>Waits until the run's completion handler has ended: it touches the form from another thread.</summary>
+    Sub WaitForRun(main As Frm_main)
+        WaitFor(Function() Not CBool(GetType(Frm_main).GetField("busy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main)))
+    End Sub
+
+    ''' <summary>Saves the default settings (Reset and Reload fail under Mono once a value is saved).</summary>
+    Sub FreshSettings()
+        With Global.DefragDrives.My.MySettings.Default
+            .EngChk = True
+            .ItaChk = False
+            .ConsoleChk = False
+            .WinClStyle = False
+            .Save()
+        End With
+    End Sub
+
+    ''' <summary>The value of a setting as saved in the user's settings file.</summary>
+    Function Saved(name As String) As String
+        Dim config = Directory.GetFiles(Environment.GetEnvironmentVariable("XDG_DATA_HOME"), "user.config", SearchOption.AllDirectories).Single()
+        Return XElement.Load(config).Descendants("setting").Single(Function(e) e.@name = name).Value
+    End Function
+
     Function ScreenText() As String
         Return If(File.Exists(Screen), File.ReadAllText(Screen), "")
     End Function
@@ -55,3 +84,25 @@ Module Ui
     End Sub
 
 End Module
+
+''' <summary>A test on a Frm_main with fresh settings, closed after the test.</summary>
+Public MustInherit Class FormTest
+    Implements IDisposable
+
+    Protected main As Frm_main
+
+    Protected Sub Open(ParamArray letters() As String)
+        Ui.FreshSettings()
+        main = Ui.Show()
+        Dim boxes = {main.txt_1, main.txt_2, main.txt_3}
+        For i = 0 To letters.Length - 1
+            boxes(i).Text = letters(i)
+        Next
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        If main IsNot Nothing AndAlso Not main.IsDisposed Then main.Close()
+        Application.VisualStyleState = VisualStyles.VisualStyleState.ClientAndNonClientAreasEnabled
+    End Sub
+
+End Class
