@@ -81,10 +81,13 @@ Public Class RuleTests
     <Fact>
     Sub StatusDotsGrowThenWrap()
         Open()
-        main.Status_1.Text = "Analyzing . . ."
+        main.Status_1.Text = "Analyzing . ."
         main.Timer2.Start()
-        Ui.WaitFor(Function() main.Status_1.Text = "Analyzing")
-        Ui.WaitFor(Function() main.Status_1.Text = "Analyzing .")
+        For Each shown In {"Analyzing . . .", "Analyzing"}
+            Dim before = main.Status_1.Text
+            Ui.WaitFor(Function() main.Status_1.Text <> before)
+            Assert.Equal(shown, main.Status_1.Text)
+        Next
         main.Timer2.Stop()
     End Sub
 
