@@ -16,7 +16,7 @@ Module Ui
     Private WithEvents answerer As New Timer With {.Interval = 50}
 
     Sub New()
-        ' Each run saves its settings in a folder of its own (where Mono keeps them), so no earlier run's leak in.
+        ' Each run saves its settings in a folder of its own (Mono keeps them there), so no earlier run's settings leak in.
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName)
     End Sub
 
