@@ -866,6 +866,7 @@ End Sub
 
 Private Sub ExitTray_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitTray.Click
 
+    TrayIcon.Visible = False
     Application.Exit()
 
 End Sub

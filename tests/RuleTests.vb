@@ -167,6 +167,16 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Sub TrayMenuExitClosesTheFormAndRemovesTheIcon()
+        Open()
+        main.WindowState = FormWindowState.Minimized
+        Ui.WaitFor(Function() main.TrayIcon.Visible)
+        main.ExitTray.PerformClick()
+        Assert.True(main.IsDisposed)
+        Assert.False(main.TrayIcon.Visible)
+    End Sub
+
+    <Fact>
     Sub OtherSystemsAreRefused()
         Dim xp = Environment.GetEnvironmentVariable("XP_OS_NAME")
         Environment.SetEnvironmentVariable("XP_OS_NAME", "Microsoft Windows 2000 Professional")
