@@ -177,6 +177,19 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Sub ClosingDuringARunEndsDefragAndTheRestOfTheBatch()
+        Open("c", "c")
+        main.cmd_analyze.PerformClick()
+        Ui.WaitFor(Function() Process.GetProcessesByName("defrag").Any())
+        Dim running = Process.GetProcessesByName("defrag").Single()
+        main.Close()
+        Assert.True(running.HasExited)
+        Ui.WaitForRun(main)
+        Assert.Empty(Process.GetProcessesByName("defrag"))
+        Assert.False(File.Exists("dfg.bat") OrElse File.Exists("log.txt"))
+    End Sub
+
+    <Fact>
     Sub OtherSystemsAreRefused()
         Dim xp = Environment.GetEnvironmentVariable("XP_OS_NAME")
         Environment.SetEnvironmentVariable("XP_OS_NAME", "Microsoft Windows 2000 Professional")
