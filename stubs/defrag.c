@@ -9,14 +9,18 @@
 #include <string.h>
 #include <unistd.h>
 
-static int files, listing, base;
+static int files, base;
 static long long bytes;
 
-static int count(const char *path, const struct stat *st, int type, struct FTW *ftw)
+static int tally(const char *path, const struct stat *st, int type, struct FTW *ftw)
 {
-    if (type != FTW_F) return 0;
-    if (listing) printf("    %s (%lld bytes)\n", path + base, (long long)st->st_size);
-    else files++, bytes += st->st_size;
+    if (type == FTW_F) files++, bytes += st->st_size;
+    return 0;
+}
+
+static int list(const char *path, const struct stat *st, int type, struct FTW *ftw)
+{
+    if (type == FTW_F) printf("    %s (%lld bytes)\n", path + base, (long long)st->st_size);
     return 0;
 }
 
@@ -36,10 +40,9 @@ int main(int argc, char **argv)
         return 1;
     }
     printf("%s report for volume %s\n", defragment ? "Defragmentation" : "Analysis", argv[1]);
-    nftw(dir, count, 16, FTW_PHYS);
+    nftw(dir, tally, 16, FTW_PHYS);
     printf("    Files      = %d\n    Used space = %lld bytes\n", files, bytes);
-    listing = verbose;
-    if (verbose) nftw(dir, count, 16, FTW_PHYS);
+    if (verbose) nftw(dir, list, 16, FTW_PHYS);
     fflush(stdout);
     sleep(1);
     if (defragment) printf("Defragmentation of %s complete.\n", argv[1]);
