@@ -229,11 +229,10 @@ Public Sub Frm_main_load(ByVal sender As System.Object, ByVal e As System.EventA
     ' position counts as True.
     If InStr(My.Computer.Info.OSFullName, "XP") Then
 
-        ' Exited is raised off the UI thread because p1 has no SynchronizingObject, and
-        ' DefragComplete and AnalysisComplete both touch controls. Turning this check off keeps
-        ' those calls from throwing. txtarray is also built only on this branch; on any other
-        ' system the form closes before a handler can index it.
-        Control.CheckForIllegalCrossThreadCalls = False
+        ' With the form as its SynchronizingObject, p1 raises Exited on the UI thread, so
+        ' DefragComplete and AnalysisComplete can touch controls. txtarray is also built only on
+        ' this branch; on any other system the form closes before a handler can index it.
+        p1.SynchronizingObject = Me
         txtarray = New Object() {txt_1, txt_2, txt_3, txt_4, txt_5, txt_6, txt_7, txt_8, txt_9, txt_10}
 
         ' The visual style is applied only here at load. That is why the Interface menu saves the

@@ -52,9 +52,12 @@ Public Class JobTests
     <Fact>
     Sub DefragmentRunsAndTellsItIsCompleted()
         Open("c")
+        Dim readyOn As Threading.Thread = Nothing
+        AddHandler main.Status_1.TextChanged, Sub() readyOn = Threading.Thread.CurrentThread
         main.cmd_defrag.PerformClick()
         Assert.True(main.Chk_shutdown.Enabled)
         Ui.WaitForRun(main)
+        Assert.Same(Threading.Thread.CurrentThread, readyOn)
         Assert.Equal({"Notification: Defragmentation completed."}, Ui.Dialogs)
         Assert.False(main.Chk_shutdown.Enabled)
         Assert.Contains("Defragmentation of C: complete.", File.ReadAllText("log.txt"))

@@ -44,7 +44,7 @@ Module Ui
         Loop
     End Sub
 
-    ''' <summary>Waits until the run's completion handler has ended: it touches the form from another thread.</summary>
+    ''' <summary>Waits until the run's completion handler has ended.</summary>
     Sub WaitForRun(main As Frm_main)
         WaitFor(Function() Not CBool(GetType(Frm_main).GetField("busy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main)))
     End Sub
