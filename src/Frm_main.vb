@@ -272,6 +272,10 @@ End Sub
 
 Private Sub Frm_main_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
 
+    ' The batch is ended first, so it cannot start the next drive's defrag once the one running
+    ' is killed below.
+    If busy AndAlso Not p1.HasExited Then p1.Kill()
+
     ' This kills every process named defrag on the machine, not only those started by dfg.bat.
     For Each p As Process In Process.GetProcessesByName("defrag")
         p.Kill()

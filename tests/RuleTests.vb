@@ -183,9 +183,10 @@ Public Class RuleTests
         Ui.WaitFor(Function() Process.GetProcessesByName("defrag").Any())
         Dim running = Process.GetProcessesByName("defrag").Single()
         main.Close()
-        Assert.True(running.HasExited)
+        Assert.False(Ui.Runs(running))
+        Assert.Empty(Process.GetProcessesByName("defrag").Where(AddressOf Ui.Runs))
         Ui.WaitForRun(main)
-        Assert.Empty(Process.GetProcessesByName("defrag"))
+        Assert.Empty(Process.GetProcessesByName("defrag").Where(AddressOf Ui.Runs))
         Assert.False(File.Exists("dfg.bat") OrElse File.Exists("log.txt"))
     End Sub
 

@@ -49,6 +49,12 @@ Module Ui
         WaitFor(Function() Not CBool(GetType(Frm_main).GetField("busy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main)))
     End Sub
 
+    ''' <summary>Whether a process still runs: a defrag killed after its batch is left a zombie until this host reaps it.</summary>
+    Function Runs(p As Process) As Boolean
+        Dim stat = "/proc/" & p.Id & "/stat"
+        Return File.Exists(stat) AndAlso Not File.ReadAllText(stat).Split(")"c).Last().TrimStart().StartsWith("Z")
+    End Function
+
     ''' <summary>Saves the default settings (Reset and Reload fail under Mono once a value is saved).</summary>
     Sub FreshSettings()
         With Global.DefragDrives.My.MySettings.Default
