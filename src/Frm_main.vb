@@ -631,7 +631,7 @@ Private Sub CreaBatchToolStripMenuItem_Click(ByVal sender As System.Object, ByVa
             Me.Timer1.Interval = 5000
             Me.Timer1.Start()
             Me.Status_1.Text = "Batch generato!"
-            MsgBox(value & " generato nella cartella:" & vbNewLine & Application.StartupPath, vbOKOnly, "Notifica")
+            MsgBox(value & " generato nella cartella:" & vbNewLine & CurDir(), vbOKOnly, "Notifica")
         End If
     Else
         'English
@@ -673,12 +673,12 @@ Private Sub CreaBatchToolStripMenuItem_Click(ByVal sender As System.Object, ByVa
             Me.Timer1.Interval = 5000
             Me.Timer1.Start()
             Me.Status_1.Text = "Batch generated!"
-            MsgBox(value & " generated in folder:" & vbNewLine & Application.StartupPath, vbOKOnly, "Notification")
+            MsgBox(value & " generated in folder:" & vbNewLine & CurDir(), vbOKOnly, "Notification")
         End If
     End If
 
-    'open explorer in startup path
-    Process.Start("explorer.exe", Application.StartupPath)
+    'open explorer in working directory
+    Process.Start("explorer.exe", CurDir())
 
 End Sub
 
@@ -789,7 +789,7 @@ Private Sub cmd_log_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 
     Me.Timer1.Start()
 
     'open log file with notepad
-    If File.Exists(Application.StartupPath & "\log.txt") Then
+    If File.Exists("log.txt") Then
         Process.Start("notepad.exe", "log.txt")
         If Me.ItalianToolStripMenuItem.Checked = True Then
             Me.Status_1.Text = "File di Log aperto"
