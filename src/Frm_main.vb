@@ -581,7 +581,7 @@ End Sub
 
 Private Sub CreaBatchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreaBatchToolStripMenuItem.Click
 
-    Dim batname As String
+    Dim extension As String
     Dim check As String = "yes"
     Dim value As String = ""
 
@@ -595,8 +595,8 @@ Private Sub CreaBatchToolStripMenuItem_Click(ByVal sender As System.Object, ByVa
             ' This takes the text after the last dot. With no dot, InStrRev returns 0 and Mid
             ' starts at 1, so the whole name is compared. For example, "user" becomes "user.bat",
             ' "a.txt" becomes "a.txt.bat", and "x.bat" is kept.
-            batname = (Mid(value, InStrRev(value, ".") + 1))
-            If batname <> "bat" Then
+            extension = Mid(value, InStrRev(value, ".") + 1)
+            If extension <> "bat" Then
                 value = value & ".bat"
             End If
         End If
@@ -639,8 +639,8 @@ Private Sub CreaBatchToolStripMenuItem_Click(ByVal sender As System.Object, ByVa
         If value = "" Then
             check = "no"
         Else
-            batname = (Mid(value, InStrRev(value, ".") + 1))
-            If batname <> "bat" Then
+            extension = Mid(value, InStrRev(value, ".") + 1)
+            If extension <> "bat" Then
                 value = value & ".bat"
             End If
         End If
