@@ -15,14 +15,15 @@ Public Class Frm_main
 
     ''' <summary>
     ''' One Process instance is reused for every analysis and defrag run. Its StartInfo is always
-    ''' pi, so the WindowStyle set before Start carries over until the next run sets it again.
+    ''' batchStartInfo, so the WindowStyle set before Start carries over until the next run sets it
+    ''' again.
     ''' </summary>
-    Private p1 As New Process()
+    Private batchProcess As New Process()
     ''' <summary>
     ''' This is a relative name, so dfg.bat is written, started and deleted through the working
     ''' directory, as is log.txt.
     ''' </summary>
-    Private pi As New ProcessStartInfo("dfg.bat")
+    Private batchStartInfo As New ProcessStartInfo("dfg.bat")
     ''' <summary>
     ''' True from the start of a run until its completion handler. txt_1_TextChanged reads it so a
     ''' new letter does not re-enable Analyze and Defragment mid-run.
@@ -96,9 +97,9 @@ Private Sub DefragComplete(ByVal sender As Object, ByVal e As System.EventArgs)
         Status_1.Text = "Ready"
     End If
 
-    ' Each run adds its own handler to the shared p1. Removing it here stops the next run, which
-    ' may be an analysis, from also running this handler.
-    RemoveHandler p1.Exited, AddressOf DefragComplete
+    ' Each run adds its own handler to the shared batchProcess. Removing it here stops the next
+    ' run, which may be an analysis, from also running this handler.
+    RemoveHandler batchProcess.Exited, AddressOf DefragComplete
 
     ' With shutdown chosen, the form is left disabled and busy stays True. "-t 00" shuts down with
     ' no delay.
@@ -133,7 +134,7 @@ Private Sub AnalysisComplete(ByVal sender As Object, ByVal e As System.EventArgs
         Status_1.Text = "Ready"
     End If
 
-    RemoveHandler p1.Exited, AddressOf AnalysisComplete
+    RemoveHandler batchProcess.Exited, AddressOf AnalysisComplete
     EnableFrmMain()
 
     busy = False
@@ -229,10 +230,10 @@ Public Sub Frm_main_load(ByVal sender As System.Object, ByVal e As System.EventA
     ' position counts as True.
     If InStr(My.Computer.Info.OSFullName, "XP") Then
 
-        ' With the form as its SynchronizingObject, p1 raises Exited on the UI thread, so
+        ' With the form as its SynchronizingObject, batchProcess raises Exited on the UI thread, so
         ' DefragComplete and AnalysisComplete can touch controls. txtarray is also built only on
         ' this branch; on any other system the form closes before a handler can index it.
-        p1.SynchronizingObject = Me
+        batchProcess.SynchronizingObject = Me
         txtarray = New Object() {txt_1, txt_2, txt_3, txt_4, txt_5, txt_6, txt_7, txt_8, txt_9, txt_10}
 
         ' The visual style is applied only here at load. That is why the Interface menu saves the
@@ -274,7 +275,7 @@ Private Sub Frm_main_FormClosing(ByVal sender As Object, ByVal e As FormClosingE
 
     ' The batch is ended first, so it cannot start the next drive's defrag once the one running
     ' is killed below.
-    If busy AndAlso Not p1.HasExited Then p1.Kill()
+    If busy AndAlso Not batchProcess.HasExited Then batchProcess.Kill()
 
     ' This kills every process named defrag on the machine, not only those started by dfg.bat.
     For Each p As Process In Process.GetProcessesByName("defrag")
@@ -402,9 +403,9 @@ End Sub
 
 Private Sub cmd_Defrag_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_defrag.Click
 
-    p1.StartInfo = pi
+    batchProcess.StartInfo = batchStartInfo
     ' Without this the Exited event never fires and the completion handler never runs.
-    p1.EnableRaisingEvents = True
+    batchProcess.EnableRaisingEvents = True
     DisableFrmMain()
     ' The shutdown option is offered only while a defrag runs; analysis leaves it disabled.
     Chk_shutdown.Enabled = True
@@ -481,24 +482,24 @@ Private Sub cmd_Defrag_Click(ByVal sender As Object, ByVal e As EventArgs) Handl
 
     ' The handler has to be attached before Start. Exited can fire once the process ends, and with
     ' no handler attached the form would stay disabled.
-    AddHandler p1.Exited, AddressOf DefragComplete
+    AddHandler batchProcess.Exited, AddressOf DefragComplete
 
     If ViewConsoleToolStripMenuItem.Checked = True Then
         'visualize console
-        p1.StartInfo.WindowStyle = ProcessWindowStyle.Normal
-        p1.Start()
+        batchProcess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
+        batchProcess.Start()
     Else
         'hide console
-        p1.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        p1.Start()
+        batchProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+        batchProcess.Start()
     End If
 
 End Sub
 
 Private Sub cmd_analyze_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_analyze.Click
 
-    p1.StartInfo = pi
-    p1.EnableRaisingEvents = True
+    batchProcess.StartInfo = batchStartInfo
+    batchProcess.EnableRaisingEvents = True
     DisableFrmMain()
     busy = True
     Me.Cursor = Cursors.WaitCursor
@@ -565,16 +566,16 @@ Private Sub cmd_analyze_Click(ByVal sender As Object, ByVal e As EventArgs) Hand
         End If
     End If
 
-    AddHandler p1.Exited, AddressOf AnalysisComplete
+    AddHandler batchProcess.Exited, AddressOf AnalysisComplete
 
     If ViewConsoleToolStripMenuItem.Checked = True Then
         'visualize console
-        p1.StartInfo.WindowStyle = ProcessWindowStyle.Normal
-        p1.Start()
+        batchProcess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
+        batchProcess.Start()
     Else
         'hide console
-        p1.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        p1.Start()
+        batchProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+        batchProcess.Start()
     End If
 
 End Sub
