@@ -274,8 +274,11 @@ End Sub
 Private Sub Frm_main_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
 
     ' The batch is ended first, so it cannot start the next drive's defrag once the one running
-    ' is killed below.
-    If busy AndAlso Not batchProcess.HasExited Then batchProcess.Kill()
+    ' is killed below. The run is stopped, not completed, so its Exited event is turned off first.
+    If busy AndAlso Not batchProcess.HasExited Then
+        batchProcess.EnableRaisingEvents = False
+        batchProcess.Kill()
+    End If
 
     ' This kills every process named defrag on the machine, not only those started by dfg.bat.
     For Each p As Process In Process.GetProcessesByName("defrag")

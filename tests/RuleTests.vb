@@ -177,15 +177,18 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Sub ClosingDuringARunEndsDefragAndTheRestOfTheBatch()
+    Sub ClosingDuringARunEndsDefragAndTheRestOfTheBatchWithNoCompletion()
         Open("c", "c")
-        main.cmd_analyze.PerformClick()
+        main.cmd_defrag.PerformClick()
         Ui.WaitFor(Function() Process.GetProcessesByName("defrag").Any())
         Dim running = Process.GetProcessesByName("defrag").Single()
         main.Close()
         Assert.False(Ui.Runs(running))
         Assert.Empty(Process.GetProcessesByName("defrag").Where(AddressOf Ui.Runs))
-        Ui.WaitForRun(main)
+        ' A completion handler that the kill raised would run while messages are pumped here.
+        Dim until = Now.AddSeconds(2)
+        Ui.WaitFor(Function() Now > until)
+        Assert.Empty(Ui.Dialogs)
         Assert.Empty(Process.GetProcessesByName("defrag").Where(AddressOf Ui.Runs))
         Assert.False(File.Exists("dfg.bat") OrElse File.Exists("log.txt"))
     End Sub
